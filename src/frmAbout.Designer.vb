@@ -1,0 +1,76 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class frmAbout
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.lblSoftwareName = New System.Windows.Forms.Label()
+        Me.lblCompanyName = New System.Windows.Forms.Label()
+        Me.btnOK = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'lblSoftwareName
+        '
+        Me.lblSoftwareName.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblSoftwareName.Location = New System.Drawing.Point(12, 15)
+        Me.lblSoftwareName.Name = "lblSoftwareName"
+        Me.lblSoftwareName.Size = New System.Drawing.Size(270, 20)
+        Me.lblSoftwareName.TabIndex = 0
+        Me.lblSoftwareName.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblCompanyName
+        '
+        Me.lblCompanyName.Location = New System.Drawing.Point(12, 45)
+        Me.lblCompanyName.Name = "lblCompanyName"
+        Me.lblCompanyName.Size = New System.Drawing.Size(270, 20)
+        Me.lblCompanyName.TabIndex = 1
+        Me.lblCompanyName.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'btnOK
+        '
+        Me.btnOK.Location = New System.Drawing.Point(110, 80)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(75, 25)
+        Me.btnOK.TabIndex = 2
+        Me.btnOK.Text = "OK"
+        '
+        'frmAbout
+        '
+        Me.AcceptButton = Me.btnOK
+        Me.ClientSize = New System.Drawing.Size(294, 117)
+        Me.Controls.Add(Me.lblSoftwareName)
+        Me.Controls.Add(Me.lblCompanyName)
+        Me.Controls.Add(Me.btnOK)
+        Me.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmAbout"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "About"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents lblSoftwareName As Label
+    Friend WithEvents lblCompanyName As Label
+    Friend WithEvents btnOK As Button
+End Class

@@ -1,0 +1,208 @@
+Imports System.Resources
+Imports System.Threading
+
+' Each test gets its own working folder with its own resources.resx; the saved list in the
+' shared data folder is put back as it was afterwards.
+Public Class Form1Tests
+    Implements IDisposable
+
+    Private ReadOnly strSavedFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Idea Goldmine", "savedaffilates.txt")
+    Private ReadOnly strWorkFolder As String = Path.Combine(Path.GetTempPath(), "AffiliateTrackerTest" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly strOldDirectory As String = Environment.CurrentDirectory
+    Private ReadOnly strOldSaved As String
+
+    Public Sub New()
+        Call Directory.CreateDirectory(strWorkFolder)
+        If (File.Exists(strSavedFile)) Then
+            strOldSaved = File.ReadAllText(strSavedFile)
+        End If
+        Environment.CurrentDirectory = strWorkFolder
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.CurrentDirectory = strOldDirectory
+        If (strOldSaved Is Nothing) Then
+            Call File.Delete(strSavedFile)
+        Else
+            Call File.WriteAllText(strSavedFile, strOldSaved)
+        End If
+        Call Directory.Delete(strWorkFolder, True)
+    End Sub
+
+#Region "HELPERS"
+    Private Sub WriteResx(strName As String, Optional oExtra As Dictionary(Of String, Object) = Nothing)
+        Using rsxw As New ResXResourceWriter(Path.Combine(strWorkFolder, "resources.resx"))
+            Call rsxw.AddResource("txtName", strName)
+            Call rsxw.AddResource("txtCompanyName", "Test Company")
+            If (oExtra IsNot Nothing) Then
+                For Each kv In oExtra
+                    Call rsxw.AddResource(kv.Key, kv.Value)
+                Next
+            End If
+        End Using
+    End Sub
+
+    Private Sub WriteSaved(ParamArray strLines As String())
+        Call Directory.CreateDirectory(Path.GetDirectoryName(strSavedFile))
+        Call File.WriteAllLines(strSavedFile, strLines)
+    End Sub
+
+    Private Function ShowForm1() As Form1
+        Dim frm As New Form1
+        Call frm.Show()
+        Call Application.DoEvents()
+        Return frm
+    End Function
+
+    Private Function Grid(frm As Form1) As DataGridView
+        Return CType(frm.Controls.Find("grdMain", True)(0), DataGridView)
+    End Function
+
+    Private Function RunTool(strTool As String, strArgs As String) As String
+        Using p = Process.Start(New ProcessStartInfo(strTool, strArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim strOut As String = p.StandardOutput.ReadToEnd()
+            Call p.WaitForExit()
+            Return strOut.Trim()
+        End Using
+    End Function
+
+    ' Runs the built program as it is started for real, in the test's working folder.
+    Private Function StartProgram() As Process
+        Return Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AffiliateTracker.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = strWorkFolder})
+    End Function
+
+    Private Function WaitForWindow(strTitle As String) As String
+        For a = 1 To 100
+            Dim strId As String = RunTool("xdotool", "search --name ""^" & strTitle & "$""")
+            If (strId <> "") Then
+                Call Thread.Sleep(1000)
+                Return strId.Split(CChar(vbLf))(0)
+            End If
+            Call Thread.Sleep(200)
+        Next
+        Throw New TimeoutException("No window " & strTitle)
+    End Function
+
+    ' Clicks at a point of the window, relative to its top left corner.
+    Private Sub ClickAt(strWindow As String, intX As Integer, intY As Integer)
+        Call RunTool("xdotool", "mousemove --window " & strWindow & " " & intX & " " & intY & " click 1")
+        Call Thread.Sleep(700)
+    End Sub
+#End Region
+
+    <Fact>
+    Public Sub StartShowsTitleAndSavedRowsPaddedTo20()
+        Call WriteResx("Start Test")
+        Call WriteSaved("Alpha][10][5][http://a.example/x", "][][][", "Beta][20][7][")
+        Using frm = ShowForm1()
+            Assert.Equal("Start Test", frm.Text)
+            Assert.True(Directory.Exists(Path.GetDirectoryName(strSavedFile)))
+            Dim grd = Grid(frm)
+            Assert.Equal(20, grd.Rows.Count)
+            Assert.Equal({"Alpha", "10", "5", "http://a.example/x"}, Enumerable.Range(0, 4).Select(Function(c) CStr(grd.Item(c, 0).Value)))
+            Assert.Equal("Beta", grd.Item(0, 1).Value)
+            Assert.Null(grd.Item(0, 2).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShortSavedLineLeavesGridEmpty()
+        Call WriteResx("Short Line Test")
+        Call WriteSaved("Alpha][10][5][http://a.example/x", "Broken][1")
+        Using frm = ShowForm1()
+            Dim grd = Grid(frm)
+            Assert.Equal(20, grd.Rows.Count)
+            Assert.Null(grd.Item(0, 0).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MissingResxShowsMessageAndEnds()
+        Call WriteSaved("Alpha][10][5][x")
+        Using p = StartProgram()
+            Dim strWindow As String = WaitForWindow("Error")
+            Call RunTool("xdotool", "key --window " & strWindow & " Return")
+            Assert.True(p.WaitForExit(10000))
+        End Using
+        ' Ended at once: the empty grid was not saved over the list.
+        Assert.Equal("Alpha][10][5][x", File.ReadAllText(strSavedFile).Trim())
+    End Sub
+
+    ' Points below are from the designer layout with no banners: the panel sits at (0, 30),
+    ' the grid at (31, 39) in it, rows are 22 high and the copy column is the last 24 pixels.
+    <Fact>
+    Public Sub ExitSavesEditedRows()
+        Call WriteResx("Exit Test")
+        Call WriteSaved("Alpha][10][5][http://a.example/x")
+        Using p = StartProgram()
+            Dim strWindow As String = WaitForWindow("Exit Test")
+            Call ClickAt(strWindow, 40, 80)
+            Call RunTool("xdotool", "type Gamma")
+            Call RunTool("xdotool", "key Tab")
+            Call ClickAt(strWindow, 20, 12) 'FILE
+            Call ClickAt(strWindow, 25, 36) 'EXIT
+            Assert.True(p.WaitForExit(10000))
+        End Using
+        Dim strLines As String() = File.ReadAllLines(strSavedFile)
+        Assert.Equal(20, strLines.Length)
+        Assert.Equal("Gamma][10][5][http://a.example/x", strLines(0))
+        Assert.Equal("][][][", strLines(1))
+    End Sub
+
+    <Fact>
+    Public Sub CopyCellPutsLinkOnClipboard()
+        Call WriteResx("Copy Test")
+        Call WriteSaved("Alpha][10][5][http://a.example/x", "Beta][20][7][")
+        Using p = StartProgram()
+            Try
+                Dim strWindow As String = WaitForWindow("Copy Test")
+                Call ClickAt(strWindow, 685, 102) 'BETA: EMPTY LINK
+                Assert.Equal("", RunTool("xclip", "-o -selection clipboard"))
+                Assert.False(p.HasExited)
+                Call ClickAt(strWindow, 685, 80) 'ALPHA
+                Assert.Equal("http://a.example/x", RunTool("xclip", "-o -selection clipboard"))
+            Finally
+                Call p.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTitleAndCompany()
+        Call WriteResx("About Test")
+        Dim strShown As String = Nothing
+        Using frm = ShowForm1(), tmr As New System.Windows.Forms.Timer With {.Interval = 300}
+            AddHandler tmr.Tick, Sub()
+                                     Call tmr.Stop()
+                                     Dim frmOpen As Form = Application.OpenForms.OfType(Of frmAbout)().First()
+                                     strShown = frmOpen.Controls.Find("lblSoftwareName", True)(0).Text & "|" & frmOpen.Controls.Find("lblCompanyName", True)(0).Text
+                                     Call CType(frmOpen.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                 End Sub
+            Call tmr.Start()
+            Dim mnu = CType(frm.Controls.Find("MenuStrip1", True)(0), MenuStrip)
+            Call CType(mnu.Items("HelpToolStripMenuItem"), ToolStripMenuItem).DropDownItems("AboutToolStripMenuItem").PerformClick()
+        End Using
+        Assert.Equal("About Test|Test Company", strShown)
+    End Sub
+
+    <Fact>
+    Public Sub GetStringOccurencesCountsIgnoringCaseWithoutOverlap()
+        Using frm As New Form1
+            Assert.Equal(2, frm.GetStringOccurences("Link LINK", "link"))
+            Assert.Equal(1, frm.GetStringOccurences("aaa", "aa"))
+            Assert.Equal(0, frm.GetStringOccurences("abc", "x"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExtractFileFromResourceWritesTheResource()
+        Dim strTarget As String = Path.Combine(strWorkFolder, "Form1.resources")
+        Using frm As New Form1
+            Call frm.ExtractFileFromResource("Affiliate_Tracker.Form1.resources", strTarget)
+        End Using
+        Using stream = GetType(Form1).Assembly.GetManifestResourceStream("Affiliate_Tracker.Form1.resources")
+            Assert.Equal(stream.Length, New FileInfo(strTarget).Length)
+        End Using
+    End Sub
+
+End Class
