@@ -10,6 +10,7 @@ Public Class Form1Tests
     Private ReadOnly strWorkFolder As String = Path.Combine(Path.GetTempPath(), "AffiliateTrackerTest" & Guid.NewGuid().ToString("N"))
     Private ReadOnly strOldDirectory As String = Environment.CurrentDirectory
     Private ReadOnly strOldSaved As String
+    Private ReadOnly lstStarted As New List(Of Process)
 
     Public Sub New()
         Call Directory.CreateDirectory(strWorkFolder)
@@ -20,6 +21,10 @@ Public Class Form1Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each p In lstStarted.Where(Function(x) Not x.HasExited)
+            Call p.Kill()
+            Call p.WaitForExit()
+        Next
         Environment.CurrentDirectory = strOldDirectory
         If (strOldSaved Is Nothing) Then
             Call File.Delete(strSavedFile)
@@ -68,7 +73,9 @@ Public Class Form1Tests
 
     ' Runs the built program as it is started for real, in the test's working folder.
     Private Function StartProgram() As Process
-        Return Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AffiliateTracker.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = strWorkFolder})
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AffiliateTracker.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = strWorkFolder})
+        Call lstStarted.Add(p)
+        Return p
     End Function
 
     Private Function WaitForWindow(strTitle As String) As String
@@ -119,11 +126,9 @@ Public Class Form1Tests
     <Fact>
     Public Sub MissingResxShowsMessageAndEnds()
         Call WriteSaved("Alpha][10][5][x")
-        Using p = StartProgram()
-            Dim strWindow As String = WaitForWindow("Error")
-            Call RunTool("xdotool", "key --window " & strWindow & " Return")
-            Assert.True(p.WaitForExit(10000))
-        End Using
+        Dim p = StartProgram()
+        Call RunTool("xdotool", "key --window " & WaitForWindow("Error") & " Return")
+        Assert.True(p.WaitForExit(10000))
         ' Ended at once: the empty grid was not saved over the list.
         Assert.Equal("Alpha][10][5][x", File.ReadAllText(strSavedFile).Trim())
     End Sub
@@ -134,15 +139,14 @@ Public Class Form1Tests
     Public Sub ExitSavesEditedRows()
         Call WriteResx("Exit Test")
         Call WriteSaved("Alpha][10][5][http://a.example/x")
-        Using p = StartProgram()
-            Dim strWindow As String = WaitForWindow("Exit Test")
-            Call ClickAt(strWindow, 40, 80)
-            Call RunTool("xdotool", "type Gamma")
-            Call RunTool("xdotool", "key Tab")
-            Call ClickAt(strWindow, 20, 12) 'FILE
-            Call ClickAt(strWindow, 25, 36) 'EXIT
-            Assert.True(p.WaitForExit(10000))
-        End Using
+        Dim p = StartProgram()
+        Dim strWindow As String = WaitForWindow("Exit Test")
+        Call ClickAt(strWindow, 40, 80)
+        Call RunTool("xdotool", "type Gamma")
+        Call RunTool("xdotool", "key Tab")
+        Call ClickAt(strWindow, 20, 12) 'FILE
+        Call ClickAt(strWindow, 25, 36) 'EXIT
+        Assert.True(p.WaitForExit(10000))
         Dim strLines As String() = File.ReadAllLines(strSavedFile)
         Assert.Equal(20, strLines.Length)
         Assert.Equal("Gamma][10][5][http://a.example/x", strLines(0))
@@ -153,18 +157,13 @@ Public Class Form1Tests
     Public Sub CopyCellPutsLinkOnClipboard()
         Call WriteResx("Copy Test")
         Call WriteSaved("Alpha][10][5][http://a.example/x", "Beta][20][7][")
-        Using p = StartProgram()
-            Try
-                Dim strWindow As String = WaitForWindow("Copy Test")
-                Call ClickAt(strWindow, 685, 102) 'BETA: EMPTY LINK
-                Assert.Equal("", RunTool("xclip", "-o -selection clipboard"))
-                Assert.False(p.HasExited)
-                Call ClickAt(strWindow, 685, 80) 'ALPHA
-                Assert.Equal("http://a.example/x", RunTool("xclip", "-o -selection clipboard"))
-            Finally
-                Call p.Kill()
-            End Try
-        End Using
+        Dim p = StartProgram()
+        Dim strWindow As String = WaitForWindow("Copy Test")
+        Call ClickAt(strWindow, 685, 102) 'BETA: EMPTY LINK
+        Assert.Equal("", RunTool("xclip", "-o -selection clipboard"))
+        Assert.False(p.HasExited)
+        Call ClickAt(strWindow, 685, 80) 'ALPHA
+        Assert.Equal("http://a.example/x", RunTool("xclip", "-o -selection clipboard"))
     End Sub
 
     <Fact>
