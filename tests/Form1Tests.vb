@@ -133,8 +133,9 @@ Public Class Form1Tests
         Assert.Equal("Alpha][10][5][x", File.ReadAllText(strSavedFile).Trim())
     End Sub
 
-    ' Points below are from the designer layout with no banners: the panel sits at (0, 30),
-    ' the grid at (31, 39) in it, rows are 22 high and the copy column is the last 24 pixels.
+    ' Points below are from the layout with no banners (the panel at (0, 30), the grid at (31, 39)
+    ' in it, the copy column its last 24 pixels), scaled as Mono scales it with Liberation Sans:
+    ' y 80 is in the first row, y 102 in the second.
     <Fact>
     Public Sub ExitSavesEditedRows()
         Call WriteResx("Exit Test")
@@ -183,6 +184,63 @@ Public Class Form1Tests
         End Using
         Assert.Equal("About Test|Test Company", strShown)
     End Sub
+
+#Region "BANNERS"
+    Private Function Banner(frm As Form1, strName As String) As PictureBox
+        Return CType(frm.Controls.Find(strName, True)(0), PictureBox)
+    End Function
+
+    ' A real click at the middle of a control, while this thread handles the window's events.
+    Private Sub ClickOn(ctl As Control)
+        Dim pt As Point = ctl.PointToScreen(New Point(ctl.Width \ 2, ctl.Height \ 2))
+        Using p = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & pt.X & " " & pt.Y & " click 1") With {.UseShellExecute = False})
+            Dim sw = Stopwatch.StartNew()
+            Do While (Not p.HasExited OrElse sw.ElapsedMilliseconds < 1000)
+                Call Application.DoEvents()
+                Call Thread.Sleep(20)
+            Loop
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BannersShowAndOpenTheirOwnLinks()
+        Call WriteResx("Banner Test", New Dictionary(Of String, Object) From {
+            {"chkInsertBottomAd", True}, {"chkInsertLeftAd", True}, {"chkInsertRightAd", True},
+            {"bottom_png", New Bitmap(8, 2)}, {"left_png", New Bitmap(2, 8)}, {"right_png", New Bitmap(3, 8)},
+            {"txtAdLink728x90", "http://bottom.example/"}, {"txtAdLink160x600_LEFT", "http://left.example/"}, {"txtAdLink160x600_RIGHT", "http://right.example/"}})
+        Using frm = ShowForm1()
+            For Each strName In {"picLeftAd", "picBottomAd", "picRightAd"}
+                Assert.True(Banner(frm, strName).Visible)
+                Call ClickOn(Banner(frm, strName))
+            Next
+            Assert.Equal(New Size(2, 8), Banner(frm, "picLeftAd").Image.Size)
+            Assert.Equal(New Size(8, 2), Banner(frm, "picBottomAd").Image.Size)
+            Assert.Equal(New Size(3, 8), Banner(frm, "picRightAd").Image.Size)
+        End Using
+        Dim strOpened As String = Path.Combine(strWorkFolder, "opened-links.txt")
+        For a = 1 To 50
+            If (File.Exists(strOpened) AndAlso File.ReadAllLines(strOpened).Length = 3) Then Exit For
+            Call Thread.Sleep(100)
+        Next
+        Assert.Equal({"http://left.example/", "http://bottom.example/", "http://right.example/"}, File.ReadAllLines(strOpened))
+    End Sub
+
+    <Fact>
+    Public Sub WindowSizeFollowsTheBannersThatAreOn()
+        Call WriteResx("Layout Test", New Dictionary(Of String, Object) From {{"chkInsertLeftAd", False}})
+        Using frm = ShowForm1()
+            ' 585 high on Windows: Mono scales the panel's height (510) by its own font's height.
+            Assert.Equal(New Size(728, frm.Controls.Find("pnlMain", True)(0).Height + 75), frm.Size)
+            Assert.False(Banner(frm, "picLeftAd").Visible)
+        End Using
+        Call WriteResx("Layout Test", New Dictionary(Of String, Object) From {{"chkInsertBottomAd", True}, {"bottom_png", New Bitmap(8, 2)}})
+        Using frm = ShowForm1()
+            Assert.Equal(763, frm.Width)
+            Assert.True(Banner(frm, "picBottomAd").Visible)
+            Assert.False(Banner(frm, "picRightAd").Visible)
+        End Using
+    End Sub
+#End Region
 
     <Fact>
     Public Sub GetStringOccurencesCountsIgnoringCaseWithoutOverlap()
