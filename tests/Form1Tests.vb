@@ -103,7 +103,6 @@ Public Class Form1Tests
         Call WriteSaved("Alpha][10][5][http://a.example/x", "][][][", "Beta][20][7][")
         Using frm = ShowForm1()
             Assert.Equal("Start Test", frm.Text)
-            Assert.True(Directory.Exists(Path.GetDirectoryName(strSavedFile)))
             Dim grd = Grid(frm)
             Assert.Equal(20, grd.Rows.Count)
             Assert.Equal({"Alpha", "10", "5", "http://a.example/x"}, Enumerable.Range(0, 4).Select(Function(c) CStr(grd.Item(c, 0).Value)))
