@@ -59,8 +59,8 @@ Public Class Form1Tests
         Return frm
     End Function
 
-    Private Function Grid(frm As Form1) As DataGridView
-        Return CType(frm.Controls.Find("grdMain", True)(0), DataGridView)
+    Private Function FindControl(Of T As Control)(ctlParent As Control, strName As String) As T
+        Return CType(ctlParent.Controls.Find(strName, True)(0), T)
     End Function
 
     Private Function RunTool(strTool As String, strArgs As String) As String
@@ -103,7 +103,7 @@ Public Class Form1Tests
         Call WriteSaved("Alpha][10][5][http://a.example/x", "][][][", "Beta][20][7][")
         Using frm = ShowForm1()
             Assert.Equal("Start Test", frm.Text)
-            Dim grd = Grid(frm)
+            Dim grd = FindControl(Of DataGridView)(frm, "grdMain")
             Assert.Equal(20, grd.Rows.Count)
             Assert.Equal({"Alpha", "10", "5", "http://a.example/x"}, Enumerable.Range(0, 4).Select(Function(c) CStr(grd.Item(c, 0).Value)))
             Assert.Equal("Beta", grd.Item(0, 1).Value)
@@ -116,7 +116,7 @@ Public Class Form1Tests
         Call WriteResx("Short Line Test")
         Call WriteSaved("Alpha][10][5][http://a.example/x", "Broken][1")
         Using frm = ShowForm1()
-            Dim grd = Grid(frm)
+            Dim grd = FindControl(Of DataGridView)(frm, "grdMain")
             Assert.Equal(20, grd.Rows.Count)
             Assert.Null(grd.Item(0, 0).Value)
         End Using
@@ -174,21 +174,17 @@ Public Class Form1Tests
             AddHandler tmr.Tick, Sub()
                                      Call tmr.Stop()
                                      Dim frmOpen As Form = Application.OpenForms.OfType(Of frmAbout)().First()
-                                     strShown = frmOpen.Controls.Find("lblSoftwareName", True)(0).Text & "|" & frmOpen.Controls.Find("lblCompanyName", True)(0).Text
-                                     Call CType(frmOpen.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                     strShown = FindControl(Of Label)(frmOpen, "lblSoftwareName").Text & "|" & FindControl(Of Label)(frmOpen, "lblCompanyName").Text
+                                     Call FindControl(Of Button)(frmOpen, "btnOK").PerformClick()
                                  End Sub
             Call tmr.Start()
-            Dim mnu = CType(frm.Controls.Find("MenuStrip1", True)(0), MenuStrip)
+            Dim mnu = FindControl(Of MenuStrip)(frm, "MenuStrip1")
             Call CType(mnu.Items("HelpToolStripMenuItem"), ToolStripMenuItem).DropDownItems("AboutToolStripMenuItem").PerformClick()
         End Using
         Assert.Equal("About Test|Test Company", strShown)
     End Sub
 
 #Region "BANNERS"
-    Private Function Banner(frm As Form1, strName As String) As PictureBox
-        Return CType(frm.Controls.Find(strName, True)(0), PictureBox)
-    End Function
-
     ' A real click at the middle of a control, while this thread handles the window's events.
     Private Sub ClickOn(ctl As Control)
         Dim pt As Point = ctl.PointToScreen(New Point(ctl.Width \ 2, ctl.Height \ 2))
@@ -209,12 +205,12 @@ Public Class Form1Tests
             {"txtAdLink728x90", "http://bottom.example/"}, {"txtAdLink160x600_LEFT", "http://left.example/"}, {"txtAdLink160x600_RIGHT", "http://right.example/"}})
         Using frm = ShowForm1()
             For Each strName In {"picLeftAd", "picBottomAd", "picRightAd"}
-                Assert.True(Banner(frm, strName).Visible)
-                Call ClickOn(Banner(frm, strName))
+                Assert.True(FindControl(Of PictureBox)(frm, strName).Visible)
+                Call ClickOn(FindControl(Of PictureBox)(frm, strName))
             Next
-            Assert.Equal(New Size(2, 8), Banner(frm, "picLeftAd").Image.Size)
-            Assert.Equal(New Size(8, 2), Banner(frm, "picBottomAd").Image.Size)
-            Assert.Equal(New Size(3, 8), Banner(frm, "picRightAd").Image.Size)
+            Assert.Equal(New Size(2, 8), FindControl(Of PictureBox)(frm, "picLeftAd").Image.Size)
+            Assert.Equal(New Size(8, 2), FindControl(Of PictureBox)(frm, "picBottomAd").Image.Size)
+            Assert.Equal(New Size(3, 8), FindControl(Of PictureBox)(frm, "picRightAd").Image.Size)
         End Using
         Dim strOpened As String = Path.Combine(strWorkFolder, "opened-links.txt")
         For a = 1 To 50
@@ -229,14 +225,14 @@ Public Class Form1Tests
         Call WriteResx("Layout Test", New Dictionary(Of String, Object) From {{"chkInsertLeftAd", False}})
         Using frm = ShowForm1()
             ' 585 high on Windows: Mono scales the panel's height (510) by its own font's height.
-            Assert.Equal(New Size(728, frm.Controls.Find("pnlMain", True)(0).Height + 75), frm.Size)
-            Assert.False(Banner(frm, "picLeftAd").Visible)
+            Assert.Equal(New Size(728, FindControl(Of Panel)(frm, "pnlMain").Height + 75), frm.Size)
+            Assert.False(FindControl(Of PictureBox)(frm, "picLeftAd").Visible)
         End Using
         Call WriteResx("Layout Test", New Dictionary(Of String, Object) From {{"chkInsertBottomAd", True}, {"bottom_png", New Bitmap(8, 2)}})
         Using frm = ShowForm1()
             Assert.Equal(763, frm.Width)
-            Assert.True(Banner(frm, "picBottomAd").Visible)
-            Assert.False(Banner(frm, "picRightAd").Visible)
+            Assert.True(FindControl(Of PictureBox)(frm, "picBottomAd").Visible)
+            Assert.False(FindControl(Of PictureBox)(frm, "picRightAd").Visible)
         End Using
     End Sub
 #End Region
