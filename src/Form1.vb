@@ -58,15 +58,14 @@ Public Class Form1
                     ' A row whose four cells were all empty is saved as "][][][", so blank rows
                     ' are dropped here and the padding below adds them back.
                     If (strArray(a) <> "][][][") Then 'BODGE TO CHECK THAT IT IS NOT THE DELIMITER
-                        ' Each line must hold at least four "]["-separated fields; a shorter line
-                        ' throws and the Catch below empties the grid.
-                        Dim parts As String() = {Split(strArray(a), "][")(0), Split(strArray(a), "][")(1), Split(strArray(a), "][")(2), Split(strArray(a), "][")(3)}
+                        ' The line is padded with empty fields, so a line with fewer than four
+                        ' "]["-separated fields still loads, its missing cells left empty.
+                        Dim parts As String() = {Split(strArray(a) & "][][][", "][")(0), Split(strArray(a) & "][][][", "][")(1), Split(strArray(a) & "][][][", "][")(2), Split(strArray(a) & "][][][", "][")(3)}
                         grdMain.Rows.Add(parts)
                     End If
                 Next
             End If
         Catch
-            ' One bad line discards every row already loaded, not only that line.
             grdMain.Rows.Clear()
         End Try
         ' Pads the grid to 20 rows; if 20 or more were loaded, no rows are added. Users cannot add
@@ -160,8 +159,9 @@ Public Class Form1
 #Region "SaveRestoreSettings"
     Private Sub SaveSettings()
         Try
-            If (File.Exists(strProgramDataFolder & "\savedaffilates.txt")) Then
-                File.Delete(strProgramDataFolder & "\savedaffilates.txt")
+            ' THE GRID IS WRITTEN TO A TEMPORARY FILE FIRST; THE OLD LIST IS REPLACED ONLY ONCE IT IS WRITTEN IN FULL
+            If (File.Exists(strProgramDataFolder & "\savedaffilates.tmp")) Then
+                File.Delete(strProgramDataFolder & "\savedaffilates.tmp")
             End If
 
 
@@ -169,10 +169,16 @@ Public Class Form1
             For a = 0 To grdMain.Rows.Count - 1
                 ' Empty cells concatenate as "", so a blank row is written as "][][][", which the
                 ' loader skips.
-                Call WriteToFile(strProgramDataFolder & "\savedaffilates.txt", 1, CStr(grdMain.Item(0, a).Value & "][" & grdMain.Item(1, a).Value & "][" & grdMain.Item(2, a).Value & "][" & grdMain.Item(3, a).Value))
+                Call WriteToFile(strProgramDataFolder & "\savedaffilates.tmp", 1, CStr(grdMain.Item(0, a).Value & "][" & grdMain.Item(1, a).Value & "][" & grdMain.Item(2, a).Value & "][" & grdMain.Item(3, a).Value))
             Next
+            If (File.Exists(strProgramDataFolder & "\savedaffilates.txt")) Then
+                File.Delete(strProgramDataFolder & "\savedaffilates.txt")
+            End If
+            Call File.Move(strProgramDataFolder & "\savedaffilates.tmp", strProgramDataFolder & "\savedaffilates.txt")
 
-        Catch : End Try
+        Catch ex As Exception
+            Call MsgBox("The list could not be saved." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error")
+        End Try
     End Sub
 
     Private Sub RestoreSettings()
@@ -245,12 +251,12 @@ Public Class Form1
         ' Column 4 is the copy-icon column; it copies the Link cell (column 3) of the same row.
         If (e.ColumnIndex = 4) Then
             Try
+                ' An empty link makes SetText throw; the Catch then skips the tooltip.
+                Call Clipboard.SetText(CStr(grdMain.Item(3, e.RowIndex).Value))
                 ' The tooltip is positioned relative to the form, so the screen cursor position is
                 ' converted first.
                 Dim p As Point = PointToClient(Cursor.Position)
                 Call ToolTip1.Show("Copied", Me, p.X, p.Y + 7, 1000)
-                ' An empty link makes SetText throw; the Catch ignores it.
-                Call Clipboard.SetText(CStr(grdMain.Item(3, e.RowIndex).Value))
             Catch
             End Try
         End If

@@ -72,8 +72,9 @@ Public Class Form1Tests
     End Function
 
     ' Runs the built program as it is started for real, in the test's working folder.
-    Private Function StartProgram() As Process
-        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AffiliateTracker.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = strWorkFolder})
+    ' A shell command put first (strBefore) sets up the program's process before it starts.
+    Private Function StartProgram(Optional strBefore As String = "") As Process
+        Dim p = Process.Start(New ProcessStartInfo("bash", "-c """ & strBefore & " exec mono '" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AffiliateTracker.exe") & "'""") With {.UseShellExecute = False, .WorkingDirectory = strWorkFolder})
         Call lstStarted.Add(p)
         Return p
     End Function
@@ -112,13 +113,14 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub ShortSavedLineLeavesGridEmpty()
+    Public Sub ShortSavedLineKeepsEveryRow()
         Call WriteResx("Short Line Test")
-        Call WriteSaved("Alpha][10][5][http://a.example/x", "Broken][1")
+        Call WriteSaved("Alpha][10][5][http://a.example/x", "Broken][1", "Gamma][3][4][")
         Using frm = ShowForm1()
             Dim grd = FindControl(Of DataGridView)(frm, "grdMain")
             Assert.Equal(20, grd.Rows.Count)
-            Assert.Null(grd.Item(0, 0).Value)
+            Assert.Equal({"Alpha", "Broken", "Gamma"}, Enumerable.Range(0, 3).Select(Function(r) CStr(grd.Item(0, r).Value)))
+            Assert.Equal({"Broken", "1", "", ""}, Enumerable.Range(0, 4).Select(Function(c) CStr(grd.Item(c, 1).Value)))
         End Using
     End Sub
 
@@ -151,6 +153,16 @@ Public Class Form1Tests
         Assert.Equal(20, strLines.Length)
         Assert.Equal("Gamma][10][5][http://a.example/x", strLines(0))
         Assert.Equal("][][][", strLines(1))
+
+        ' A write that fails (here no file may grow, as on a full disk) says so and keeps the old list.
+        p = StartProgram("trap '' XFSZ; ulimit -f 0;")
+        strWindow = WaitForWindow("Exit Test")
+        Call ClickAt(strWindow, 20, 12) 'FILE
+        Call ClickAt(strWindow, 25, 36) 'EXIT
+        Call RunTool("xdotool", "key --window " & WaitForWindow("Error") & " Return")
+        Assert.True(p.WaitForExit(10000))
+        Assert.Equal(strLines, File.ReadAllLines(strSavedFile))
+        Call File.Delete(Path.ChangeExtension(strSavedFile, ".tmp"))
     End Sub
 
     <Fact>
