@@ -60,7 +60,8 @@ Public Class Form1
                     If (strArray(a) <> "][][][") Then 'BODGE TO CHECK THAT IT IS NOT THE DELIMITER
                         ' The line is padded with empty fields, so a line with fewer than four
                         ' "]["-separated fields still loads, its missing cells left empty.
-                        Dim parts As String() = {Split(strArray(a) & "][][][", "][")(0), Split(strArray(a) & "][][][", "][")(1), Split(strArray(a) & "][][][", "][")(2), Split(strArray(a) & "][][][", "][")(3)}
+                        strArray(a) = strArray(a) & "][][]["
+                        Dim parts As String() = {Split(strArray(a), "][")(0), Split(strArray(a), "][")(1), Split(strArray(a), "][")(2), Split(strArray(a), "][")(3)}
                         grdMain.Rows.Add(parts)
                     End If
                 Next
